@@ -311,8 +311,8 @@ Public Class MainWindow
             NewScript.Load(Path)
             For Each Line As Script.Line In NewScript.Lines
                 ' The match ignores case, and only the first matching call is edited. If none is
-                ' found, the field stays Nothing and the next edit appends a new call to the end
-                ' of the script.
+                ' found, the field stays Nothing and UpdateScript below appends a new call to the
+                ' end of the script.
                 If GetType(Script.FunctionCall).IsAssignableFrom(Line.GetType) AndAlso String.Compare(DirectCast(Line, Script.FunctionCall).Name, "SetShadowAdjustments", True) = 0 Then
                     NewSetShadowAdjustmentsFunctionCall = DirectCast(Line, Script.FunctionCall)
                     Exit For
@@ -328,6 +328,8 @@ Public Class MainWindow
         SetShadowAdjustmentsFunctionCall = NewSetShadowAdjustmentsFunctionCall
 
         Script = NewScript
+        ' SetAdjustments refreshed the previous call; the text box shows the loaded one.
+        UpdateScript()
         LoadedPath = Path
         SaveToolStripMenuItem.Enabled = True
         SaveAsToolStripMenuItem.Enabled = True

@@ -10,7 +10,7 @@ Public Class FileTests
             Assert.Equal(0.25D, Window.NumericTextBox2.Value)
             Assert.Equal(0.4D, Window.NumericTextBox7.Value)
             Assert.Equal(-0.2D, Window.NumericTextBox8.Value)
-            Assert.Equal("SetShadowAdjustments(-0.1, 0.25, 0, 0, 0, 0, 0.4, -0.2);", Window.TextBox1.Text)
+            Assert.Equal(Script(2), Window.TextBox1.Text)
             Assert.StartsWith(Path.GetFileName(ScriptPath) & " - ", Window.Text)
         End Using
     End Sub
