@@ -242,7 +242,9 @@ Public Class MainWindow
         End If
         Graphics.Dispose()
 
+        Dim OldImage As Image = PictureBox1.Image
         PictureBox1.Image = NewBitmap
+        If OldImage IsNot Nothing Then OldImage.Dispose()
     End Sub
 
 #End Region
@@ -257,14 +259,14 @@ Public Class MainWindow
         If SetShadowAdjustmentsFunctionCall IsNot Nothing Then
             ' All eight values are parsed before any control changes, so a parse error leaves the
             ' form as it was and reaches the caller.
-            NewAdjustments(0) = Single.Parse(SetShadowAdjustmentsFunctionCall.Arguments(0))
-            NewAdjustments(1) = Single.Parse(SetShadowAdjustmentsFunctionCall.Arguments(1))
-            NewAdjustments(2) = Single.Parse(SetShadowAdjustmentsFunctionCall.Arguments(2))
-            NewAdjustments(3) = Single.Parse(SetShadowAdjustmentsFunctionCall.Arguments(3))
-            NewAdjustments(4) = Single.Parse(SetShadowAdjustmentsFunctionCall.Arguments(4))
-            NewAdjustments(5) = Single.Parse(SetShadowAdjustmentsFunctionCall.Arguments(5))
-            NewAdjustments(6) = Single.Parse(SetShadowAdjustmentsFunctionCall.Arguments(6))
-            NewAdjustments(7) = Single.Parse(SetShadowAdjustmentsFunctionCall.Arguments(7))
+            NewAdjustments(0) = Single.Parse(SetShadowAdjustmentsFunctionCall.Arguments(0), Globalization.CultureInfo.InvariantCulture)
+            NewAdjustments(1) = Single.Parse(SetShadowAdjustmentsFunctionCall.Arguments(1), Globalization.CultureInfo.InvariantCulture)
+            NewAdjustments(2) = Single.Parse(SetShadowAdjustmentsFunctionCall.Arguments(2), Globalization.CultureInfo.InvariantCulture)
+            NewAdjustments(3) = Single.Parse(SetShadowAdjustmentsFunctionCall.Arguments(3), Globalization.CultureInfo.InvariantCulture)
+            NewAdjustments(4) = Single.Parse(SetShadowAdjustmentsFunctionCall.Arguments(4), Globalization.CultureInfo.InvariantCulture)
+            NewAdjustments(5) = Single.Parse(SetShadowAdjustmentsFunctionCall.Arguments(5), Globalization.CultureInfo.InvariantCulture)
+            NewAdjustments(6) = Single.Parse(SetShadowAdjustmentsFunctionCall.Arguments(6), Globalization.CultureInfo.InvariantCulture)
+            NewAdjustments(7) = Single.Parse(SetShadowAdjustmentsFunctionCall.Arguments(7), Globalization.CultureInfo.InvariantCulture)
         Else
             For I As Integer = 0 To 7
                 NewAdjustments(I) = 0
@@ -488,11 +490,11 @@ Public Class MainWindow
     End Sub
 
     ''' <summary>
-    ''' Uses the current culture, as Single.Parse in SetAdjustments does. The two must stay matched
-    ''' or saved values read back wrong.
+    ''' Uses the invariant culture, as Single.Parse in SetAdjustments does, so scripts keep a dot
+    ''' decimal separator. The two must stay matched or saved values read back wrong.
     ''' </summary>
     Public Function ToArgument(Value As Single) As String
-        Return Value.ToString
+        Return Value.ToString(Globalization.CultureInfo.InvariantCulture)
     End Function
 
     ''' <summary>

@@ -15,16 +15,27 @@ Public Class FileTests
         End Using
     End Sub
 
-    <Fact>
-    Public Sub CtrlSSavesTheEditedCallAndKeepsEveryOtherLine()
+    ''' <summary>
+    ''' The script keeps its dot decimals under a culture that writes a comma, such as de-DE.
+    ''' </summary>
+    <Theory>
+    <InlineData("en-US")>
+    <InlineData("de-DE")>
+    Public Sub CtrlSSavesTheEditedCallAndKeepsEveryOtherLine(Culture As String)
         Dim ScriptPath As String = WriteScript(Script)
-        Using Window As MainWindow = OpenWindow()
-            Assert.True(Window.LoadFile(ScriptPath))
-            Window.NumericTextBox1.Text = "0.5"
-            ' The key press as Windows Forms hands it to the window: WM_KEYDOWN (&H100) of S with Ctrl.
-            Raise(Window, "ProcessCmdKey", Message.Create(Window.Handle, &H100, New IntPtr(Keys.S), IntPtr.Zero), Keys.Control Or Keys.S)
-            Assert.Equal({"// Car shadow", "SetCarAttributes( ""a"", 1 );", "  SetShadowAdjustments(0.5, 0.25, 0, 0, 0, 0, 0.4, -0.2); // shadow", ""}, File.ReadAllLines(ScriptPath))
-        End Using
+        Dim UserCulture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(Culture)
+        Try
+            Using Window As MainWindow = OpenWindow()
+                Assert.True(Window.LoadFile(ScriptPath))
+                Window.NumericTextBox1.Text = 0.5D.ToString
+                ' The key press as Windows Forms hands it to the window: WM_KEYDOWN (&H100) of S with Ctrl.
+                Raise(Window, "ProcessCmdKey", Message.Create(Window.Handle, &H100, New IntPtr(Keys.S), IntPtr.Zero), Keys.Control Or Keys.S)
+                Assert.Equal({"// Car shadow", "SetCarAttributes( ""a"", 1 );", "  SetShadowAdjustments(0.5, 0.25, 0, 0, 0, 0, 0.4, -0.2); // shadow", ""}, File.ReadAllLines(ScriptPath))
+            End Using
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = UserCulture
+        End Try
     End Sub
 
     <Fact>

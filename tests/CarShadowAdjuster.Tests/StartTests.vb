@@ -18,11 +18,13 @@ Public Class StartTests
             Window.ShowInsideToolStripMenuItem.PerformClick()
             Assert.True(Window.ShowTrianglesToolStripMenuItem.Enabled)
 
+            ' The pixel is read first, as the redraw disposes the image it replaces.
             Dim Before As Image = Window.PictureBox1.Image
+            Dim Center As New Point(Window.PictureBox1.ClientSize.Width \ 2 + 10, Window.PictureBox1.ClientSize.Height \ 2 + 10)
+            Dim BeforePixel As Color = DirectCast(Before, Bitmap).GetPixel(Center.X, Center.Y)
             Window.ShowFillToolStripMenuItem.PerformClick()
             Assert.NotSame(Before, Window.PictureBox1.Image)
-            Dim Center As New Point(Window.PictureBox1.ClientSize.Width \ 2 + 10, Window.PictureBox1.ClientSize.Height \ 2 + 10)
-            Assert.NotEqual(DirectCast(Before, Bitmap).GetPixel(Center.X, Center.Y), DirectCast(Window.PictureBox1.Image, Bitmap).GetPixel(Center.X, Center.Y))
+            Assert.NotEqual(BeforePixel, DirectCast(Window.PictureBox1.Image, Bitmap).GetPixel(Center.X, Center.Y))
         End Using
     End Sub
 
