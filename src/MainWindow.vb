@@ -94,11 +94,11 @@ Public Class MainWindow
                 Dim Result As New SizeF(0, 0)
                 ' The left offset is inversed
                 If Left Then
-                    Result.Width -= CSng(NumericTextBoxX.Value) * ChangeMultiplier
+                    Result.Width -= NumericTextBoxX.Value * ChangeMultiplier
                 Else
-                    Result.Width += CSng(NumericTextBoxX.Value) * ChangeMultiplier
+                    Result.Width += NumericTextBoxX.Value * ChangeMultiplier
                 End If
-                Result.Height -= CSng(NumericTextBoxY.Value) * ChangeMultiplier
+                Result.Height -= NumericTextBoxY.Value * ChangeMultiplier
                 Return Result
             End Get
         End Property
@@ -558,7 +558,7 @@ Public Class MainWindow
     Private Dragging As ShadowPoint = Nothing
     Private Sub PictureBox1_MouseDown(sender As Object, e As MouseEventArgs) Handles PictureBox1.MouseDown
         If e.Button <> System.Windows.Forms.MouseButtons.Left Then Exit Sub
-        Dragging = GetPointAt(CType(e.Location, PointF))
+        Dragging = GetPointAt(e.Location)
     End Sub
 
     ''' <summary>
@@ -586,11 +586,11 @@ Public Class MainWindow
             With Dragging
                 ' Left points mirror X and all points invert Y, matching ShadowPoint.Offset.
                 If .Left Then
-                    .NumericTextBoxX.Value -= CSng(Difference.Width / ChangeMultiplier)
+                    .NumericTextBoxX.Value -= Difference.Width / ChangeMultiplier
                 Else
-                    .NumericTextBoxX.Value += CSng(Difference.Width / ChangeMultiplier)
+                    .NumericTextBoxX.Value += Difference.Width / ChangeMultiplier
                 End If
-                .NumericTextBoxY.Value -= CSng(Difference.Height / ChangeMultiplier)
+                .NumericTextBoxY.Value -= Difference.Height / ChangeMultiplier
             End With
             ' Holding Shift skips snapping for free placement.
             If (GetKeyState(Keys.ShiftKey) And KEY_PRESSED) = 0 Then
@@ -601,7 +601,7 @@ Public Class MainWindow
             ' refreshes once.
             UpdateLock.Unlock()
             UpdateAdjustments()
-        ElseIf GetPointAt(CType(e.Location, PointF)) IsNot Nothing Then
+        ElseIf GetPointAt(e.Location) IsNot Nothing Then
             PictureBox1.Cursor = Cursors.Hand
         Else
             PictureBox1.Cursor = Cursors.Default
