@@ -315,7 +315,7 @@ Public Class MainWindow
                 ' The match ignores case, and only the first matching call is edited. If none is
                 ' found, the field stays Nothing and UpdateScript below appends a new call to the
                 ' end of the script.
-                If GetType(Script.FunctionCall).IsAssignableFrom(Line.GetType) AndAlso String.Compare(DirectCast(Line, Script.FunctionCall).Name, "SetShadowAdjustments", True) = 0 Then
+                If TypeOf Line Is Script.FunctionCall AndAlso String.Compare(DirectCast(Line, Script.FunctionCall).Name, "SetShadowAdjustments", True) = 0 Then
                     NewSetShadowAdjustmentsFunctionCall = DirectCast(Line, Script.FunctionCall)
                     Exit For
                 End If
