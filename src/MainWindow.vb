@@ -393,7 +393,7 @@ Public Class MainWindow
         End If
     End Sub
 
-    Public Function GetVersionSuffix()
+    Public Function GetVersionSuffix() As String
         Dim Result As String = My.Application.Info.Version.Major.ToString
         Result &= "." & My.Application.Info.Version.Minor.ToString
         If My.Application.Info.Version.Build > 0 Then
