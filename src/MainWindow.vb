@@ -13,9 +13,9 @@ Public Class MainWindow
     Public Adjustments(7) As Single
 
     ''' <summary>
-    ''' Form1_Load unlocks this only after Points is filled. Handlers that test IsLocked must skip
-    ''' their work until then, because events raised while the designer sets up the controls would
-    ''' otherwise draw with empty Points entries.
+    ''' MainWindow_Load unlocks this only after Points is filled. Handlers that test IsLocked must
+    ''' skip their work until then, because events raised while the designer sets up the controls
+    ''' would otherwise draw with empty Points entries.
     ''' </summary>
     Public UpdateLock As New UpdateLock(1)
 
@@ -304,7 +304,7 @@ Public Class MainWindow
     ''' </summary>
     Public Function LoadFile(Path As String) As Boolean
         Dim NewScript As New Script
-        ' Same save formatting as the script set up in Form1_Load.
+        ' Same save formatting as the script set up in MainWindow_Load.
         NewScript.SaveSpaceAfterLeftParentheses = False
         NewScript.SaveSpaceBeforeRightParentheses = False
 
@@ -348,7 +348,7 @@ Public Class MainWindow
     ''' The shell helper only draws the drag image. Its errors are ignored so the drop still loads
     ''' the file.
     ''' </summary>
-    Private Sub Form1_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles MyBase.DragDrop
+    Private Sub MainWindow_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles MyBase.DragDrop
         If DropTargetHelper IsNot Nothing Then
             Try
                 DropTargetHelper.Drop(DirectCast(e.Data, IDataObject), New Point(e.X, e.Y), e.Effect)
@@ -363,7 +363,7 @@ Public Class MainWindow
         LoadFile(Files(0))
     End Sub
 
-    Private Sub Form1_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles MyBase.DragEnter
+    Private Sub MainWindow_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles MyBase.DragEnter
         If e.Data.GetDataPresent(DataFormats.FileDrop) Then
             Dim Files() As String
             Files = e.Data.GetData(DataFormats.FileDrop)
@@ -422,7 +422,7 @@ Public Class MainWindow
         End If
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub MainWindow_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             ' The shell drag image helper is optional. When its COM object cannot be made, every
             ' use of it is skipped.
